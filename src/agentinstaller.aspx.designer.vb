@@ -1,0 +1,135 @@
+Option Strict On
+Option Explicit On
+
+Imports Telerik.Web.UI
+
+Partial Public Class admin_sitelocations_agentinstaller
+
+    '''<summary>
+    '''litHead control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents litHead As Global.System.Web.UI.WebControls.Literal
+
+    '''<summary>
+    '''RadCodeBlock1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents RadCodeBlock1 As Global.Telerik.Web.UI.RadCodeBlock
+
+    '''<summary>
+    '''Head1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
+
+    '''<summary>
+    '''RadScriptManager1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents RadScriptManager1 As Global.Telerik.Web.UI.RadScriptManager
+
+    '''<summary>
+    '''RadAjaxManager1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents RadAjaxManager1 As Global.Telerik.Web.UI.RadAjaxManager
+
+    '''<summary>
+    '''Image2 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Image2 As Global.System.Web.UI.WebControls.Image
+
+    '''<summary>
+    '''FIPMode control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents FIPMode As Global.System.Web.UI.WebControls.RadioButtonList
+
+    '''<summary>
+    '''MSILabel control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents MSILabel As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''DownloadAgentButton control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents DownloadAgentButton As Global.System.Web.UI.WebControls.LinkButton
+
+    '''<summary>
+    '''CloseButton control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents CloseButton As Global.System.Web.UI.WebControls.LinkButton
+
+    '''<summary>
+    '''MainPanel control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents MainPanel As Global.Telerik.Web.UI.RadAjaxPanel
+
+    '''<summary>
+    '''form1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''Gets a strongly typed reference to the current user profile.
+    '''</summary>
+    '''<returns>Strongly typed reference.</returns>
+    Protected ReadOnly Property Profile() As Global.System.Web.Profile.DefaultProfile
+        Get
+            Return CType(Context.Profile, Global.System.Web.Profile.DefaultProfile)
+        End Get
+    End Property
+
+    '''<summary>
+    '''Gets a strongly typed reference to the current Global.asax instance.
+    '''</summary>
+    '''<returns>Strongly typed reference.</returns>
+    Protected ReadOnly Property ApplicationInstance() As Global.ASP.global_asax
+        Get
+            Return CType(Context.ApplicationInstance, Global.ASP.global_asax)
+        End Get
+    End Property
+End Class
