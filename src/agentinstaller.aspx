@@ -1,4 +1,4 @@
-<%@ Page EnableSessionState="true" Language="VB" AutoEventWireup="false" CodeFile="agentinstaller.aspx.vb" Inherits="admin_sitelocations_agentinstaller" ViewStateEncryptionMode="Always" %>
+<%@ Page EnableSessionState="true" Language="VB" AutoEventWireup="false" CodeBehind="agentinstaller.aspx.vb" Inherits="admin_sitelocations_agentinstaller" ViewStateEncryptionMode="Always" %>
 
 <!DOCTYPE html>
 
