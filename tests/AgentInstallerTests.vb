@@ -1,5 +1,6 @@
 Imports System.Net
 Imports System.Net.Http
+Imports System.Text.RegularExpressions
 Imports Xunit
 
 ''' <summary>
@@ -22,6 +23,17 @@ Public Class AgentInstallerTests
         Assert.Contains(".exe /s SiteID=1 InTransitKey=key-one URL=" & Site & " FIPSMode=False<", page)
     End Function
 
+    <Fact>
+    Public Async Function ChangingTheFipsChoiceBuildsTheCommandAgain() As Task
+        Dim page = Await (Await OpenInstaller("?SiteID=1")).Content.ReadAsStringAsync()
+        Dim form As New Dictionary(Of String, String) From {{"__EVENTTARGET", "FIPMode$1"}, {"__EVENTARGUMENT", ""}, {"FIPMode", "True"}}
+        For Each field As Match In Regex.Matches(page, "name=""(__VIEWSTATE|__EVENTVALIDATION)"" id=""\w+"" value=""([^""]*)""")
+            form(field.Groups(1).Value) = field.Groups(2).Value
+        Next
+        Dim response = Await Client.PostAsync(Site & "/agentinstaller.aspx", New FormUrlEncodedContent(form))
+        Assert.Contains(" FIPSMode=True<", Await response.Content.ReadAsStringAsync())
+    End Function
+
     <Theory>
     <InlineData("?SiteID=999")>
     <InlineData("")>
@@ -35,6 +47,13 @@ Public Class AgentInstallerTests
     Public Async Function ANewSessionIsSentToTheStartPage() As Task
         Dim response = Await Client.GetAsync(Site & "/agentinstaller.aspx")
         Assert.Equal("/default.aspx", response.RequestMessage.RequestUri.AbsolutePath)
+    End Function
+
+    <Fact>
+    Public Async Function DownloadAgentIsReceivedAsADownload() As Task
+        Dim response = Await Client.GetAsync(Site & "/download.asp")
+        response.EnsureSuccessStatusCode()
+        Assert.Equal("attachment", response.Content.Headers.ContentDisposition.DispositionType)
     End Function
 
 End Class
