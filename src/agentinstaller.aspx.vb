@@ -34,10 +34,7 @@ Partial Class admin_sitelocations_agentinstaller
 
     Sub PopulateFields()
 
-        Dim strAgentCall As String = ""
-
-        Dim dt As New DataTable()
-        dt = SiteLocation.QuerySiteLocations(New String(0) {CStr(Session("SiteID"))})
+        Dim dt As DataTable = SiteLocation.QuerySiteLocations(New String() {CStr(Session("SiteID"))})
 
         If dt.Rows.Count = 0 Then
             HttpContext.Current.Session("FunctionCall") = "Page = " + Page.Request.Url.AbsolutePath + ", Method = " + System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString
