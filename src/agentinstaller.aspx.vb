@@ -37,7 +37,7 @@ Partial Class admin_sitelocations_agentinstaller
         Dim dt As DataTable = SiteLocation.QuerySiteLocations(New String() {CStr(Session("SiteID"))})
 
         If dt.Rows.Count = 0 Then
-            HttpContext.Current.Session("FunctionCall") = "Page = " + Page.Request.Url.AbsolutePath + ", Method = " + System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString
+            HttpContext.Current.Session("FunctionCall") = "Page = " + Page.Request.Url.AbsolutePath + ", Method = " + System.Reflection.MethodInfo.GetCurrentMethod.Name
             ' Passing False keeps the request running rather than aborting the thread, and the
             ' command box stays empty.
             Response.Redirect("/error/recordnotfound.aspx", False)
