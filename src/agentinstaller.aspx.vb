@@ -43,8 +43,7 @@ Partial Class admin_sitelocations_agentinstaller
             Response.Redirect("/error/recordnotfound.aspx", False)
         Else
             For Each dr As DataRow In dt.Rows
-                Dim MyPage As Page = TryCast(HttpContext.Current.CurrentHandler, Page)
-                Dim OurPath As String = MyPage.Request.Url.Scheme & "://" & MyPage.Request.Url.Authority & MyPage.Request.ApplicationPath.TrimEnd("/"c)
+                Dim OurPath As String = Request.Url.Scheme & "://" & Request.Url.Authority & Request.ApplicationPath.TrimEnd("/"c)
                 ' Each row overwrites the text, so the last row returned wins.
                 MSILabel.Text = "passwordstateagent.exe /s SiteID=" + dr("SiteID").ToString() + " InTransitKey=" + dr("InTransitKey").ToString() + " URL=" + OurPath + " FIPSMode=" + FIPMode.SelectedValue
             Next
