@@ -21,9 +21,9 @@ Partial Class admin_sitelocations_agentinstaller
             If Session("FIPSMode") = "True" Then
                 ' This must run before PopulateFields, which reads the selected value. A missing
                 ' session value selects No.
-                FIPMode.SelectedValue = True
+                FIPMode.SelectedValue = "True"
             Else
-                FIPMode.SelectedValue = False
+                FIPMode.SelectedValue = "False"
             End If
 
             PopulateFields()
