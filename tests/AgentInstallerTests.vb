@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Imports Xunit
 
 ''' <summary>
-''' The jobs of the Agent Installer, through the site that run.sh starts, with sites 1 (key-one) and 2.
+''' What the Agent Installer does, through the site that run.sh starts, with sites 1 (key-one) and 2.
 ''' </summary>
 Public Class AgentInstallerTests
 
